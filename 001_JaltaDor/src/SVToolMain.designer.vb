@@ -1,0 +1,61 @@
+Partial Class SVToolMain
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents MainBackgroundWorker As System.ComponentModel.BackgroundWorker
+    Public WithEvents RcData As RCData
+    Public WithEvents DTPEnd As System.Windows.Forms.DateTimePicker
+    Public WithEvents DTPStart As System.Windows.Forms.DateTimePicker
+    Public WithEvents PanelRun As System.Windows.Forms.Panel
+    Public WithEvents ReportsMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents treeImageList As System.Windows.Forms.ImageList
+    Public WithEvents MainMenu As System.Windows.Forms.MenuStrip
+    Public WithEvents ExportBindingSource As System.Windows.Forms.BindingSource
+    Public WithEvents ToolTipInfo As System.Windows.Forms.ToolTip
+    Public WithEvents toLabel As System.Windows.Forms.Label
+    Public WithEvents runToolStrip As System.Windows.Forms.ToolStrip
+    Public WithEvents PanelMain As System.Windows.Forms.Panel
+    Public WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents SettingsToolStripMI As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ExitToolStripMI As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ViewMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ShowStatusBarToolStripMI As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ShowErrors As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents Test2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents RunSplitButton As System.Windows.Forms.ToolStripSplitButton
+    Public WithEvents PictureBoxBackground As System.Windows.Forms.PictureBox
+    Public WithEvents TabControlServices As System.Windows.Forms.TabControl
+    Public WithEvents TabPageExport As System.Windows.Forms.TabPage
+    Public WithEvents ExportDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents ExportBindingSource1 As System.Windows.Forms.BindingSource
+    Public WithEvents LabelVersion As System.Windows.Forms.Label
+    Public WithEvents btnEndOfYearRep As System.Windows.Forms.Button
+    Public WithEvents btnExport As System.Windows.Forms.Button
+    Public WithEvents PanelExport As System.Windows.Forms.Panel
+    Public WithEvents ImportDebugMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents rangeSplitButton As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents LabelOr As System.Windows.Forms.Label
+    Friend WithEvents PanelStatus As System.Windows.Forms.Panel
+    Public WithEvents ProgressBarMain As System.Windows.Forms.ProgressBar
+    Public WithEvents LabelStatus As System.Windows.Forms.Label
+    Friend WithEvents btnSubmit As System.Windows.Forms.Button
+    Public WithEvents gotoSubmitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckForUpdatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPrintBlankClaim As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuCreateClaim As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PatientDebuggerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents RunMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadBackgroundWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisitTalriVikWebsiteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabPageNews As System.Windows.Forms.TabPage
+    Public WithEvents WebBrowserNews As System.Windows.Forms.WebBrowser
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PanelDefault As System.Windows.Forms.Panel
+    Public WithEvents PictureBoxTrustLogo As System.Windows.Forms.PictureBox
+
+End Class
