@@ -22,7 +22,7 @@ Public Class EmailForceClaim
             "Name: " & TextBoxName.Text & vbNewLine & _
             "Date: " & Now.ToString("dd MMM yyyy")
 
-            If SVToolMain.sendEmail(SVToolMain.CHPlist.getEmail(SVToolMain.CHP), "Forced claim from " & SVToolMain.PracticeName, body, "", Nothing) Then
+            If SVToolMain.sendEmail(SVToolMain.CHPlist.getEmail(SVToolMain.CHP), "Forced claim from " & SVToolMain.PracticeName, body, , Nothing) Then
                 MessageBox.Show("Your forced claim was successfully sent.", "Success")
             End If
             ' Closes whether or not sendEmail returns True, so on False the typed text is dropped

@@ -60,7 +60,7 @@ Partial Public Class SVToolMain
                 Dim displayText As String = "Patient: " + ExportDataGridView.Rows(e.RowIndex).Cells(1).Value.ToString + ", " + ExportDataGridView.Rows(e.RowIndex).Cells(2).Value.ToString + vbNewLine + "Service: " + ExportDataGridView.Rows(e.RowIndex).Cells(3).Value.ToString + vbNewLine + vbNewLine + "The above claim will be removed from your submission, Continue?"
                 Dim rv As DialogResult = MessageBox.Show(displayText, "Remove claim?", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                 If rv = Windows.Forms.DialogResult.Yes Then
-                    ExportDataGridView.Rows.RemoveAt(e.RowIndex)
+                    ExportBindingSource.RemoveAt(e.RowIndex)
                 End If
             End If
         End If
@@ -507,6 +507,7 @@ Partial Public Class SVToolMain
                 End If
 
                 MailUseSSL = regKey.GetValue("MailUseSSL", EmailDefaultUseSSL)
+                UpdateURL = regKey.GetValue("UpdateURL", UpdateURL)
                 Dim MailType As Integer = regKey.GetValue("MailType", 0)
                 Select Case MailType
                     Case 1

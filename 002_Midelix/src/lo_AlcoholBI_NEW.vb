@@ -31,6 +31,28 @@ Public Class lo_AlcoholBI_New
 #End Region
 
     ''' <summary>
+    ''' The service's Read codes (listed in the README), its contract start and its two reports.
+    ''' </summary>
+    Public Sub New(ByVal table As DataTable)
+        MyBase.New("Alcohol BI", table)
+        ContractStart = #4/1/2008#
+        readcodes.Add("Screening", "38D4.", "388u.", "9O...")
+        readcodes.Add("BIOther", "9k1B.")
+        readcodes.Add("BI", "9k1A.")
+        readcodes.Add("Follow Up", "9k1C.")
+        readcodes.Add("Consent", "9k1D.")
+        readcodes.Add("Trigger", "38D4.", "388u.", "9O...", "9k1A.", "9k1B.", "9k1C.")
+        counts = New BIcounts
+        MyBase.counts = counts
+        ButtonPayment = New Button With {.Text = "Payment report"}
+        MenuPayment = New ToolStripMenuItem("Payment report")
+        ButtonFollowUps = New Button With {.Text = "Follow-up report"}
+        MenuFollowUps = New ToolStripMenuItem("Follow-up report")
+        AddReport(ButtonPayment, MenuPayment)
+        AddReport(ButtonFollowUps, MenuFollowUps)
+    End Sub
+
+    ''' <summary>
     ''' Audits one patient in a fixed order: screening, BI by another agency, BI, then follow-up.
     ''' The follow-up section depends on BIYear built by the BI section. Fills the BI, FollowUp,
     ''' LastBIDate, RequiresFollowUp, ConsentToFollowUp, Included, ScreeningOnly and NodeID columns

@@ -463,4 +463,50 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
 
   Private Delegate Sub SetStatusCallBack(ByVal status As String)
 
+  ''' <summary>
+  ''' Writes the blood-borne virus file of the audit: every patient on the drug misuse register
+  ''' (BBV) with the age at the audit end and the latest hepatitis B, hepatitis C and HIV entries
+  ''' up to it, as "PracticeCode_BBV_MMMyy.xml" in the submission folder. Returns its path, or ""
+  ''' when it could not be written.
+  ''' </summary>
+  Public Function RunBBVaudit() As String
+    AuditStartl = SVToolMain.AuditStart
+    AuditEndl = SVToolMain.AuditEnd
+    readcodes = New JaltaDor.readCodeList
+    readcodes.Add("Trigger", "9k5..")
+    readcodes.Add("HepB", "65F1.", "65F2.", "65F3.", "65F5.", "43hN.")
+    readcodes.Add("HepC", "43X2.", "43X3.", "4J3R.", "4J3S.", "43jC.")
+    readcodes.Add("HIV", "43C3.", "43C4.")
+
+    Dim connection As New OleDbConnection("Provider=SQLOLEDB;Data Source=" & SVToolMain.ServerName & ";Initial Catalog=" & SVToolMain.ReportsDB & ";Integrated Security=SSPI")
+    Try
+      connection.Open()
+      Dim rcdata As New JaltaDor.RCData
+      If Not poptriggers2(readcodes.GetTriggerWhere("r.ReadCode"), rcdata.Tables("Triggers"), connection) Then Return ""
+      If Not PopCriteria(readcodes.GetWhere("HepB") & " OR " & readcodes.GetWhere("HepC") & " OR " & readcodes.GetWhere("HIV"), rcdata.Readcodes, connection) Then Return ""
+
+      FillPatients(MidelixMain.BBV, "", rcdata, False, Nothing)
+      For Each row As DataRow In MidelixMain.BBV.Rows
+        Dim patient As String = "PatientKey = '" & CStr(row("PatientKey")).Replace("'", "''") & "' AND "
+        row("Age") = GetAge(CDate(row("DateOfBirth")), AuditEndl)
+        row("HepB_Code") = GetLastReadCode(rcdata.Readcodes, patient & readcodes.GetWhere("HepB"))
+        If row("HepB_Code") <> "" Then row("HepB_Date") = GetLastDate(rcdata.Readcodes, patient & readcodes.GetWhere("HepB"))
+        row("HepC_Code") = GetLastReadCode(rcdata.Readcodes, patient & readcodes.GetWhere("HepC"))
+        If row("HepC_Code") <> "" Then row("HepC_Date") = GetLastDate(rcdata.Readcodes, patient & readcodes.GetWhere("HepC"))
+        Dim value As Decimal = GetLastDecimalValue(rcdata.Readcodes, patient & readcodes.GetWhere("HepC"))
+        If value >= 0 Then row("HepC_Value") = value
+        row("HIV_Code") = GetLastReadCode(rcdata.Readcodes, patient & readcodes.GetWhere("HIV"))
+        If row("HIV_Code") <> "" Then row("HIV_Date") = GetLastDate(rcdata.Readcodes, patient & readcodes.GetWhere("HIV"))
+      Next
+
+      Dim file As String = lo_DrugMisuse.SubmissionFileName("BBV")
+      MidelixMain.BBV.WriteXml(file)
+      Return file
+    Catch ex As Exception
+      Return ""
+    Finally
+      connection.Close()
+    End Try
+  End Function
+
 End Module

@@ -1,0 +1,4 @@
+''' <summary>A window that shows one report in its viewer.</summary>
+Public Class Reports
+
+End Class
