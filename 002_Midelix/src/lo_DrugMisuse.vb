@@ -102,7 +102,8 @@ Public Class lo_DrugMisuse
         Dim Christo() As DataRow = PatientReadcodes.Select("Source = 'Read code' AND " & readcodes.GetWhere("Christo"), "StartDate DESC")
         If Christo.Length > 0 Then
             PatientRow("Christo_Date") = Christo(0)!StartDate
-            If FirstNumber(Christo(0)!Value.ToString) >= 0 Then PatientRow("Christo_Score") = FirstNumber(Christo(0)!Value.ToString)
+            Dim Score As Decimal = FirstNumber(Christo(0)!Value.ToString)
+            If Score >= 0 Then PatientRow("Christo_Score") = Score
         End If
         FillLatest(PatientRow, PatientReadcodes, "Sexual Health", "", "Sex_Health")
 #End Region
@@ -205,7 +206,6 @@ Public Class lo_DrugMisuse
         Next
         PatientRow("Points") = Points
 
-        counts.Patients.Incriment(1)
         If OnRegister Then counts.OnRegister.Incriment(1) Else counts.Removed.Incriment(1)
         If CBool(PatientRow("Pass_Toxicology")) Then counts.Toxicology.Incriment(1)
         If CBool(PatientRow("Pass_SMR")) Then counts.SMR.Incriment(1)
@@ -537,7 +537,6 @@ Public Class lo_DrugMisuse
 
     Protected Class DMcounts
         Inherits JaltaDor.EnhancedService.CountsClass
-        Public Patients As CountItem = NewCount()
         Public OnRegister As CountItem = NewCount()
         Public Removed As CountItem = NewCount()
         Public Toxicology As CountItem = NewCount()

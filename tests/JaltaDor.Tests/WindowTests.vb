@@ -107,29 +107,6 @@ Public Class WindowTests
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
     End Sub
 
-    Friend Shared Function PracticeDb() As String
-        Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/practice.sql"))
-    End Function
-
-    ''' <summary>Starts an audit and pumps messages until its results are shown; returns the windows it opened.</summary>
-    Friend Shared Function RunAndWait(form As SVToolMain, start As Action) As List(Of String)
-        Dim done As Boolean = False
-        Dim handler As RunWorkerCompletedEventHandler = Sub() done = True
-        AddHandler form.MainBackgroundWorker.RunWorkerCompleted, handler
-        Try
-            Return Dialogs.Answering(Sub()
-                                         start()
-                                         Dim limit As Date = Now.AddSeconds(60)
-                                         While Not done AndAlso Now < limit
-                                             Application.DoEvents()
-                                             Threading.Thread.Sleep(5)
-                                         End While
-                                     End Sub)
-        Finally
-            RemoveHandler form.MainBackgroundWorker.RunWorkerCompleted, handler
-        End Try
-    End Function
-
     Private Function RunOctober() As List(Of String)
         main.DTPStart.Value = #10/1/2026#
         main.DTPEnd.Value = #10/31/2026#
