@@ -72,6 +72,8 @@ Partial Public Class SVToolMain
 #Region "Start-up"
 
     Private Sub SVToolMain_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        ' The range button follows "or", wherever the form's scaling put it.
+        rangeSplitButton.Margin = New Padding(LabelOr.Right + 4 - RunSplitButton.Bounds.Right, 1, 0, 2)
         ConfigureAvailableServices()
         GetRegistry()
         For Each sc As ServiceControls In availableServices

@@ -81,12 +81,11 @@ Public Class SubmissionTests
         Using p As New Practice
             Dim grid = p.Main.ExportDataGridView
             Dim claims = grid.Rows.Count
-            Dim removed = CType(grid.Rows(0).DataBoundItem, DataRowView).Row.ItemArray.Select(Function(v) v.ToString).ToArray
-            Dim claimsTable = p.Main.RcData.Tables("Claims")
-            Dim field = Function(name As String) removed(claimsTable.Columns(name).Ordinal)
+            Dim claim = CType(grid.Rows(0).DataBoundItem, DataRowView)
+            Dim patient = claim("Surname") & ", " & claim("Forename"), service = claim("Service").ToString, chi = claim("CHINumber").ToString
             p.Main.TabControlServices.SelectedTab = p.Main.TabPageExport
             Dim asked = Answering(Sub() grid.GetType.GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)}))
-            Assert.Equal("Remove claim?" & vbNewLine & "Patient: " & field("Surname") & ", " & field("Forename") & vbNewLine & "Service: " & field("Service") &
+            Assert.Equal("Remove claim?" & vbNewLine & "Patient: " & patient & vbNewLine & "Service: " & service &
                          vbNewLine & vbNewLine & "The above claim will be removed from your submission, Continue?", Assert.Single(asked))
             Assert.Equal(claims - 1, grid.Rows.Count)
 
@@ -96,7 +95,7 @@ Public Class SubmissionTests
             Assert.Equal({"P123", "2026-10-01", "2026-10-31", "practice@gp.example"}, Values(xml, "/root/SubmissionDetails/*"))
             Dim chis = Values(xml, "/root/Claims/Claim/CHINumber")
             Assert.Equal(claims - 1, chis.Count)
-            Assert.DoesNotContain(field("CHINumber"), chis)
+            Assert.DoesNotContain(chi, chis)
             Assert.Contains("Brief Intervention", Values(xml, "/root/Claims/Claim/Service"))
             Assert.NotEmpty(p.Xml("P123_DrugMisuse_Oct26.xml").DocumentElement.ChildNodes)
         End Using
@@ -124,12 +123,13 @@ Public Class SubmissionTests
             Dim seen = p.Press(p.Main.btnSubmit)
 
             Assert.StartsWith(vbNewLine & "Your submission was successfully sent, a copy of your submission file can be found at ", Assert.Single(seen))
+            Assert.EndsWith(vbNewLine & "Your drug misuse submission was saved to " & Path.Combine(SVToolMain.SubmissionDir, "P123_DrugMisuse_Oct26.xml"), seen(0))
             Dim mail = Assert.Single(smtp.Messages)
             Assert.Contains("RCPT TO:<test.submissions@otherboard.example>", mail)
             Assert.Contains("Subject: TalriVik October Submission from Hill Surgery, Practice Number: P123", mail)
             Dim attached = Text.RegularExpressions.Regex.Matches(mail, "filename=""?([^"";\r\n]+)").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
             Assert.Equal({"P123_BBV_Oct26.xml", "P123_BI_Oct26.xml", "P123_DrugMisuse_Oct26.talrivik", "P123_Submission_Oct26.xml"}, attached.Select(Function(a) a.Substring(a.LastIndexOf("\") + 1)).OrderBy(Function(a) a, StringComparer.Ordinal))
-            Assert.Empty(p.Files("*.talrivik"))
+            Assert.Empty(Directory.GetFiles(SVToolMain.SubmissionDir, "*.talrivik"))
             Dim waited = 0
             Do Until File.Exists(marker) OrElse waited > 50
                 Threading.Thread.Sleep(100)
@@ -152,7 +152,7 @@ Public Class SubmissionTests
             Assert.StartsWith("To: test.submissions@otherboard.example", File.ReadAllText(Path.Combine(sent, "message.txt")))
             Assert.Equal({"P123_BBV_Oct26_1.xml", "P123_BI_Oct26_1.xml", "P123_DrugMisuse_Oct26_1.talrivik", "P123_Submission_Oct26_1.xml", "message.txt"},
                          Directory.GetFiles(sent).Select(Function(f) f.Substring(f.LastIndexOfAny({"/"c, "\"c}) + 1)).OrderBy(Function(f) f, StringComparer.Ordinal))
-            Assert.Empty(p.Files("*.talrivik"))
+            Assert.Empty(Directory.GetFiles(SVToolMain.SubmissionDir, "*.talrivik"))
         End Using
     End Sub
 
