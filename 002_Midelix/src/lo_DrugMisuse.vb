@@ -102,7 +102,7 @@ Public Class lo_DrugMisuse
         Dim Christo() As DataRow = PatientReadcodes.Select("Source = 'Read code' AND " & readcodes.GetWhere("Christo"), "StartDate DESC")
         If Christo.Length > 0 Then
             PatientRow("Christo_Date") = Christo(0)!StartDate
-            Dim Score As Decimal = FirstNumber(Christo(0)!Value.ToString)
+            Dim Score As Decimal = GetDecimalValue(Christo(0)!Value.ToString)
             If Score >= 0 Then PatientRow("Christo_Score") = Score
         End If
         FillLatest(PatientRow, PatientReadcodes, "Sexual Health", "", "Sex_Health")
@@ -113,25 +113,25 @@ Public Class lo_DrugMisuse
         ' period.
         Dim Methadone() As DataRow = PatientScripts(PatientReadcodes, "Methadone")
         If Methadone.Length > 0 Then
-            PatientRow("Script_Methadone_Dose") = FirstNumber(Methadone(0)!Value.ToString)
+            PatientRow("Script_Methadone_Dose") = GetDecimalValue(Methadone(0)!Value.ToString)
             PatientRow("Script_Methadone_Date") = Methadone(0)!StartDate
             PatientRow("Script_Methadone_Freq") = Issued(Methadone).ToString
             PatientRow("Methadone_Script") = Issued(Methadone) > 0
         End If
         Dim Dihydro() As DataRow = PatientScripts(PatientReadcodes, "Dihydrocodeine")
         If Dihydro.Length > 0 Then
-            PatientRow("Script_Dihydro_Dose") = FirstNumber(Dihydro(0)!Value.ToString)
+            PatientRow("Script_Dihydro_Dose") = GetDecimalValue(Dihydro(0)!Value.ToString)
             PatientRow("Script_Dihydro_Freq") = Issued(Dihydro).ToString
         End If
         Dim Diazepam() As DataRow = PatientScripts(PatientReadcodes, "Diazepam")
         If Diazepam.Length > 0 Then
-            PatientRow("Script_Diazepam_Dose") = FirstNumber(Diazepam(0)!Value.ToString)
+            PatientRow("Script_Diazepam_Dose") = GetDecimalValue(Diazepam(0)!Value.ToString)
             PatientRow("Script_Diazepam_Freq") = Issued(Diazepam).ToString
         End If
         Dim Other() As DataRow = PatientScripts(PatientReadcodes, "Other")
         If Other.Length > 0 Then
             PatientRow("Script_Other_Name") = Other(0)!Value
-            PatientRow("Script_Other_Dose") = FirstNumber(Other(0)!Value.ToString)
+            PatientRow("Script_Other_Dose") = GetDecimalValue(Other(0)!Value.ToString)
         End If
 
         ' Prescribing and Disp_Text come from the latest script of any of the four groups.
@@ -512,13 +512,6 @@ Public Class lo_DrugMisuse
 
     Private Function Issued(ByVal rows() As DataRow) As Integer
         Return rows.Where(Function(r) InPeriod(CDate(r!StartDate))).Count
-    End Function
-
-    ''' <summary>The first number in the text (e.g. 30 in "Dihydrocodeine 30mg tablets"); -1 when none.</summary>
-    Private Function FirstNumber(ByVal value As String) As Decimal
-        Dim found As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(value, "\d+(\.\d+)?")
-        If found.Success Then Return Decimal.Parse(found.Value, Globalization.CultureInfo.InvariantCulture)
-        Return -1
     End Function
 
     ''' <summary>

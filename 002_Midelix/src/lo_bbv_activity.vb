@@ -362,7 +362,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Return CType(Nothing, Date)
   End Function
 
-  Private Function GetDecimalValue(ByVal Extension As String) As Decimal
+  Friend Function GetDecimalValue(ByVal Extension As String) As Decimal
     'Returns the first Decimal value from a variable number of words
 
     Try
@@ -420,7 +420,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
   ''' <summary>
   ''' When AsOf is left at 1/1/1700, the age is taken as of the current date.
   ''' </summary>
-  Private Function GetAge(ByVal Birthdate As Date, Optional ByVal AsOf As Date = #1/1/1700#) As String
+  Friend Function GetAge(ByVal Birthdate As Date, Optional ByVal AsOf As Date = #1/1/1700#) As String
     ' ===================================================================================
     ' Purpose: Returns age correct to the nearest year given two dates.
     ' ===================================================================================

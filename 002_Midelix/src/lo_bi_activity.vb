@@ -40,16 +40,12 @@ Module lo_bi_activity
             w.WriteProcessingInstruction("xml", "version='1.0'")
             w.WriteStartElement("root")
             For Each row As DataRow In BIrows
-                'age in whole years on the day of the brief intervention
                 Dim BIdate As Date = row("LastBIDate")
-                Dim birth As Date = row("DateOfBirth")
-                Dim age As Integer = BIdate.Year - birth.Year
-                If birth.AddYears(age) > BIdate Then age = age - 1
 
                 w.WriteStartElement("BriefIntervention")
                 w.WriteElementString("PostCode", row("EncryptPostCode"))
                 w.WriteElementString("Sex", row("Sex").ToString)
-                w.WriteElementString("Age", age.ToString)
+                w.WriteElementString("Age", GetAge(row("DateOfBirth"), BIdate))
                 w.WriteElementString("BIDate", BIdate.ToString("yyyy-MM-dd"))
                 w.WriteEndElement()
             Next
