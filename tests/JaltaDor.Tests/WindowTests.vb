@@ -207,6 +207,13 @@ Public Class WindowTests
         File.Delete(latest)
         Assert.Contains("Version 2.5.0 is available", seen(0))
         Assert.Contains("Clinical system: PracticeSys 2.1", Dialogs.Answering(Sub() main.ImportDebugMenu.PerformClick())(0))
+        Dim opened As Boolean = False
+        Dialogs.Answering(Sub() main.SettingsToolStripMI.PerformClick(), Function(f)
+                                                                            opened = TypeOf f Is settings
+                                                                            f.Close()
+                                                                            Return True
+                                                                        End Function)
+        Assert.True(opened)
         main.ShowStatusBarToolStripMI.PerformClick()
         Assert.False(main.PanelStatus.Visible)
         main.gotoSubmitToolStripMenuItem.PerformClick()
@@ -223,6 +230,10 @@ Public Class WindowTests
         main.menuCreateClaim.PerformClick()
         Assert.Equal({"ALC01"}, main.Debugged.ToArray)
         Assert.Equal({"ALC01"}, main.Forced.ToArray)
+        ' Force all failing claims takes every node that allows a forced claim.
+        CType(tree.Nodes(1).Tag, TreeInfo).AllowForceClaim = True
+        main.menuAllFails.PerformClick()
+        Assert.Equal({"ALC01", CType(tree.Nodes(1).Tag, TreeInfo).PatientKey}, main.Forced.ToArray)
     End Sub
 
     <Fact>
