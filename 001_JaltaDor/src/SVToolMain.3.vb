@@ -101,6 +101,11 @@ Partial Public Class SVToolMain
         End If
     End Sub
 
+    ''' <summary>The reporting database named by the Server and Reporting database settings.</summary>
+    Public Shared Function ConnectionString() As String
+        Return "Provider=SQLOLEDB;Data Source=" & ServerName & ";Initial Catalog=" & ReportsDB & ";Integrated Security=SSPI"
+    End Function
+
     Public Shared Function getClinician(ByVal dataSet As DataSet, ByVal code As String) As String
         Dim rows() As DataRow = dataSet.Tables("Clinicians").Select("ClinicianCode = '" & code.Replace("'", "''") & "'")
         If rows.Length = 0 Then Return ""
@@ -160,7 +165,7 @@ Partial Public Class SVToolMain
             If (CurrentService = "" And es.ServiceEnabled) Or es.ServiceName = CurrentService Then services.Add(es)
         Next
         If services.Count = 0 Then Return
-        Dim connection As New OleDbConnection("Provider=SQLOLEDB;Data Source=" & ServerName & ";Initial Catalog=" & ReportsDB & ";Integrated Security=SSPI")
+        Dim connection As New OleDbConnection(ConnectionString)
         Try
             connection.Open()
         Catch ex As Exception
@@ -287,7 +292,7 @@ Partial Public Class SVToolMain
 
     ''' <summary>The data pump's last import, from PopDPLog.</summary>
     Private Sub ImportDebugMenu_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ImportDebugMenu.Click
-        Dim connection As New OleDbConnection("Provider=SQLOLEDB;Data Source=" & ServerName & ";Initial Catalog=" & ReportsDB & ";Integrated Security=SSPI")
+        Dim connection As New OleDbConnection(ConnectionString)
         Try
             connection.Open()
             If PopDPLog(connection) Then

@@ -478,7 +478,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     readcodes.Add("HepC", "43X2.", "43X3.", "4J3R.", "4J3S.", "43jC.")
     readcodes.Add("HIV", "43C3.", "43C4.")
 
-    Dim connection As New OleDbConnection("Provider=SQLOLEDB;Data Source=" & SVToolMain.ServerName & ";Initial Catalog=" & SVToolMain.ReportsDB & ";Integrated Security=SSPI")
+    Dim connection As New OleDbConnection(SVToolMain.ConnectionString)
     Try
       connection.Open()
       Dim rcdata As New JaltaDor.RCData

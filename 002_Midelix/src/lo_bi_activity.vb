@@ -10,7 +10,7 @@ Module lo_bi_activity
     ''' submission folder. Returns the file's path, or "" when it could not be written.
     ''' </summary>
     Public Function RunBIaudit() As String
-        Dim connection As New OleDb.OleDbConnection("Provider=SQLOLEDB;Data Source=" & JaltaDor.SVToolMain.ServerName & ";Initial Catalog=" & JaltaDor.SVToolMain.ReportsDB & ";Integrated Security=SSPI")
+        Dim connection As New OleDb.OleDbConnection(JaltaDor.SVToolMain.ConnectionString)
         Try
             connection.Open()
             Dim BIrows As New List(Of DataRow)
