@@ -154,14 +154,19 @@ Public MustInherit Class EnhancedService
         _AuditTable.Clear()
         For Each trigger As DataRow In _MainDataSet.Tables("Triggers").Select(readcodes.GetTriggerWhere, "Surname ASC, Forename ASC, StartDate ASC")
             If _AuditTable.Select("PatientKey = '" & trigger("PatientKey").ToString.Replace("'", "''") & "'").Length = 0 Then
-                Dim row As DataRow = _AuditTable.NewRow
-                For Each col As DataColumn In trigger.Table.Columns
-                    If _AuditTable.Columns.Contains(col.ColumnName) Then row(col.ColumnName) = trigger(col)
-                Next
-                _AuditTable.Rows.Add(row)
+                _AuditTable.Rows.Add(NewAuditRow(trigger))
             End If
         Next
     End Sub
+
+    ''' <summary>A new audit table row holding the trigger row's same-named columns.</summary>
+    Protected Function NewAuditRow(ByVal trigger As DataRow) As DataRow
+        Dim row As DataRow = _AuditTable.NewRow
+        For Each col As DataColumn In trigger.Table.Columns
+            If _AuditTable.Columns.Contains(col.ColumnName) Then row(col.ColumnName) = trigger(col)
+        Next
+        Return row
+    End Function
 
     Protected MustOverride Function AuditPatient(ByVal pInfo As TreeInfo, ByVal StartDate As Date, ByVal Trigger As String, ByVal PatientRow As DataRow) As Boolean
 

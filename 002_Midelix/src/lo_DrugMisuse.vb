@@ -315,10 +315,7 @@ Public Class lo_DrugMisuse
         For Each trigger As DataRow In _MainDataSet.Tables("Triggers").Select(readcodes.GetTriggerWhere, "StartDate DESC")
             Dim dropped As Boolean = CBool(trigger("IsDeducted")) AndAlso Not IsDBNull(trigger("DeductionDate")) AndAlso CDate(trigger("DeductionDate")) < JaltaDor.SVToolMain.AuditStart
             If Not dropped AndAlso _AuditTable.Rows.Find(trigger("PatientKey")) Is Nothing Then
-                Dim row As DataRow = _AuditTable.NewRow
-                For Each col As DataColumn In trigger.Table.Columns
-                    If _AuditTable.Columns.Contains(col.ColumnName) Then row(col.ColumnName) = trigger(col)
-                Next
+                Dim row As DataRow = NewAuditRow(trigger)
                 row("SeenByName") = JaltaDor.SVToolMain.getClinician(_MainDataSet, trigger("SeenByClinicianCode").ToString)
                 _AuditTable.Rows.Add(row)
             End If
