@@ -299,8 +299,8 @@ Public Class MidelixMain
 
             If sendEmail(email, emailSubject, emailBody, AttachmentFile, DrugAttachment, BIattachment, BBVattachment) Then
                 BringToFront()
-                If DrugMisuse.ServiceEnabled Then
-                    ' The drug misuse path is expected to contain ".talrivik", and the message
+                If DrugAttachment <> "" Then
+                    ' A drug misuse file was made: its path contains ".talrivik", and the message
                     ' reports the same stem with ".xml", so "dir\X.talrivik" is shown as
                     ' "dir\X.xml". Only the attached ".talrivik" file is then deleted.
                     MessageBox.Show("Your submission was successfully sent, a copy of your submission file can be found at " & AttachmentFile & vbNewLine & "Your drug misuse submission was saved to " & DrugAttachment.Substring(0, DrugAttachment.LastIndexOf(".talrivik")) & ".xml")

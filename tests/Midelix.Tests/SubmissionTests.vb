@@ -157,6 +157,22 @@ Public Class SubmissionTests
     End Sub
 
     <Fact>
+    Public Sub SubmitAfterAnAlcoholBIOnlyAuditShowsThePlainMessageAndTheWindowStaysOpen()
+        Using p As New Practice, smtp As New SmtpListener
+            p.Main.DTPStart.Value = #10/1/2026#
+            p.Main.DTPEnd.Value = #12/15/2026#
+            RunAndWait(p.Main, Sub() p.Main.RunMenu.DropDownItems.Cast(Of ToolStripItem).First(Function(i) i.Text = "Alcohol BI").PerformClick())
+            p.UseMail(False, True, smtp.Port)
+
+            Dim seen = p.Press(p.Main.btnSubmit)
+
+            Assert.Equal(vbNewLine & "Your submission was successfully sent, a copy of your submission file can be found at " & SVToolMain.SubmissionDir & "\P123_Submission_Dec26.xml", Assert.Single(seen))
+            Assert.Contains("P123_Submission_Dec26.xml", Assert.Single(smtp.Messages))
+            Assert.Contains(p.Main, Application.OpenForms.Cast(Of Form))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RunBIauditWritesEachBriefInterventionOfTheAuditWithItsPostcodeEncoded()
         Using p As New Practice
             Dim file = lo_bi_activity.RunBIaudit()
