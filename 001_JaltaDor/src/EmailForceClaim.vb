@@ -24,10 +24,9 @@ Public Class EmailForceClaim
 
             If SVToolMain.sendEmail(SVToolMain.CHPlist.getEmail(SVToolMain.CHP), "Forced claim from " & SVToolMain.PracticeName, body, , Nothing) Then
                 MessageBox.Show("Your forced claim was successfully sent.", "Success")
+                ' On False the form stays open with the typed text, so the claim can be sent again.
+                Close()
             End If
-            ' Closes whether or not sendEmail returns True, so on False the typed text is dropped
-            ' without a message here.
-            Close()
         Else
             MessageBox.Show("You must select your CHP from the Practice details section of the settings before you can email forced claims.")
         End If

@@ -120,6 +120,7 @@ Partial Public Class SVToolMain
                 ArrayNum += 1
             End While
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
         If Not f = "" Then
@@ -142,8 +143,9 @@ Partial Public Class SVToolMain
             End If
         End If
         If Not f = "" Then
+            Dim fs As FileStream = Nothing
             Try
-                Dim fs As FileStream = New FileStream(f, FileMode.Create)
+                fs = New FileStream(f, FileMode.Create)
                 Dim w As XmlTextWriter = New XmlTextWriter(fs, Encoding.Unicode)
                 w.Formatting = Formatting.Indented
                 w.Indentation = 4
@@ -155,6 +157,7 @@ Partial Public Class SVToolMain
                 w.Close()
                 Return f
             Catch ex As Exception
+                If fs IsNot Nothing Then fs.Close()
                 MessageBox.Show(ex.Message)
             End Try
         End If
@@ -331,44 +334,51 @@ Partial Public Class SVToolMain
                             Dim fName As String = ""
                             Dim xReader As StreamReader = New StreamReader(FileName, True)
                             Dim xTools As XmlDocument = New XmlDocument
-                            xTools.LoadXml(xReader.ReadToEnd())
+                            xData = xReader.ReadToEnd()
+                            xReader.Close()
+                            xTools.LoadXml(xData)
                             xMailSettings = xTools.ChildNodes.Item(1)
                         Catch ex As Exception
                         End Try
 
                         ''Get default mail settings
-                        For Each xMailItem As XmlElement In xMailSettings.ChildNodes
-                            Try
-                                If xMailItem.Item("ForTool").InnerText = localName Then
-                                    Dim dMailName, dMailPort As String
-                                    Dim dSSL As Boolean
-                                    Dim dAddress, dServer, dUserName, dPassword As String
-                                    dServer = xMailItem.Item("MailServer").InnerText
-                                    dMailPort = xMailItem.Item("MailPort").InnerText
-                                    dMailName = xMailItem.Item("MailAddress").InnerText
-                                    dAddress = xMailItem.Item("MailAccount").InnerText
-                                    dPassword = SimpleCrypt(xMailItem.Item("MailPassword").InnerText)
-                                    dSSL = CType(xMailItem.Item("UseSSL").InnerText, Boolean)
+                        If xMailSettings Is Nothing Then
+                            MessageBox.Show("Default email settings are currently unavailable." + vbNewLine + "Please enter your settings manually or try again later")
+                            SendOK = False
+                        Else
+                            For Each xMailItem As XmlElement In xMailSettings.ChildNodes
+                                Try
+                                    If xMailItem.Item("ForTool").InnerText = localName Then
+                                        Dim dMailName, dMailPort As String
+                                        Dim dSSL As Boolean
+                                        Dim dAddress, dServer, dUserName, dPassword As String
+                                        dServer = xMailItem.Item("MailServer").InnerText
+                                        dMailPort = xMailItem.Item("MailPort").InnerText
+                                        dMailName = xMailItem.Item("MailAddress").InnerText
+                                        dAddress = xMailItem.Item("MailAccount").InnerText
+                                        dPassword = SimpleCrypt(xMailItem.Item("MailPassword").InnerText)
+                                        dSSL = CType(xMailItem.Item("UseSSL").InnerText, Boolean)
 
-                                    If dMailName <> "" Then
-                                        message.From = New MailAddress(dMailName)
+                                        If dMailName <> "" Then
+                                            message.From = New MailAddress(dMailName)
+                                        End If
+                                        Client.EnableSsl = dSSL
+                                        If dAddress <> "" And dPassword <> "" Then
+                                            Client.Credentials = New System.Net.NetworkCredential(dAddress, dPassword)
+                                        End If
+                                        If dServer <> "" Then
+                                            Client.Host = dServer
+                                        End If
+                                        If dMailPort <> "" Then
+                                            Client.Port = CType(dMailPort, Integer)
+                                        End If
+                                        Exit For
                                     End If
-                                    Client.EnableSsl = dSSL
-                                    If dAddress <> "" And dPassword <> "" Then
-                                        Client.Credentials = New System.Net.NetworkCredential(dAddress, dPassword)
-                                    End If
-                                    If dServer <> "" Then
-                                        Client.Host = dServer
-                                    End If
-                                    If dMailPort <> "" Then
-                                        Client.Port = CType(dMailPort, Integer)
-                                    End If
-                                    Exit For
-                                End If
-                            Catch ex As Exception
-                                SendOK = False
-                            End Try
-                        Next
+                                Catch ex As Exception
+                                    SendOK = False
+                                End Try
+                            Next
+                        End If
                     Else
                         MessageBox.Show("Default email settings are currently unavailable." + vbNewLine + "Please enter your settings manually or try again later")
                         SendOK = False
@@ -446,6 +456,8 @@ Partial Public Class SVToolMain
                         End If
                     End Try
                 End If
+                message.Dispose()
+                Client.Dispose()
                 sendEmailCall = SendOK
             End If
         Else

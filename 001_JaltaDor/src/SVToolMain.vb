@@ -96,8 +96,9 @@ Partial Public Class SVToolMain
         ' timeout.
         comm.CommandText = comm_string
 
+        Dim reader As OleDbDataReader = Nothing
         Try
-            Dim reader As OleDbDataReader = comm.ExecuteReader()
+            reader = comm.ExecuteReader()
             While reader.Read
                 ' StartDate cannot be DBNull here, because the query falls back to DateRecorded
                 ' and drops rows where both are null.
@@ -149,6 +150,7 @@ Partial Public Class SVToolMain
             reader.Close()
 
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             'Report error if it fails
             matched = False
             ' queryErrorTables must be created before any of these calls. Each failure adds one
@@ -178,8 +180,9 @@ Partial Public Class SVToolMain
 
         comm.CommandTimeout = 60
 
+        Dim reader As OleDbDataReader = Nothing
         Try
-            Dim reader As OleDbDataReader = comm.ExecuteReader()
+            reader = comm.ExecuteReader()
             While reader.Read
                 Dim startDate As Date = CType(reader("StartDate"), Date).Date
 
@@ -219,6 +222,7 @@ Partial Public Class SVToolMain
             End While
             reader.Close()
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             ' This runs when anything in the first attempt throws, for example a missing
             ' DeductionDate column. This query leaves out DeductionDate, so deducted rows get
             ' AuditEnd as their deduction date instead.
@@ -231,7 +235,7 @@ Partial Public Class SVToolMain
                                "AND (" & readcodes & ") " & _
                                "AND (NOT r.StartDate IS NULL OR NOT r.DateRecorded IS NULL)"
             Try
-                Dim reader As OleDbDataReader = comm.ExecuteReader()
+                reader = comm.ExecuteReader()
                 While reader.Read
                     Dim startDate As Date = CType(reader("StartDate"), Date).Date
 
@@ -271,6 +275,7 @@ Partial Public Class SVToolMain
                 End While
                 reader.Close()
             Catch ex2 As Exception
+                If reader IsNot Nothing Then reader.Close()
                 matched = False
                 ' Only the fallback's failure is recorded here. The exception from the first
                 ' attempt is dropped.
@@ -303,8 +308,9 @@ Partial Public Class SVToolMain
         Dim comm As OleDbCommand = New OleDbCommand(comm_string, connection)
         comm.CommandTimeout = 60
 
+        Dim reader As OleDbDataReader = Nothing
         Try
-            Dim reader As OleDbDataReader = comm.ExecuteReader()
+            reader = comm.ExecuteReader()
             While reader.Read
                 Dim comparisonDate As Date = CType(reader("StartDate"), Date)
                 Dim startDate As Date = comparisonDate.Date
@@ -328,6 +334,7 @@ Partial Public Class SVToolMain
             reader.Close()
 
         Catch ex2 As Exception
+            If reader IsNot Nothing Then reader.Close()
             queryErrorTables.Add("Read Codes: " & ex2.Message)
             matched = False
         End Try
@@ -412,7 +419,7 @@ Partial Public Class SVToolMain
 
         comm = New OleDbCommand(comm_string, connection)
         comm.CommandTimeout = 60
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Try
             reader = comm.ExecuteReader()
             ' Only the first row, the highest LogID, is read. On an empty log, DPDate and
@@ -425,6 +432,7 @@ Partial Public Class SVToolMain
             End While
             reader.Close()
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             queryErrorTables.Add(ex.Message)
             matched = False
         End Try
@@ -463,7 +471,7 @@ Partial Public Class SVToolMain
         ElseIf drugname.Contains("auranofin") Or drugname.Contains("ridaura") Then
             '100103 - Gold compounds
             Return "100103 practice drug"
-        ElseIf drugname.Contains("cyclosphosphamide") Or drugname.Contains("endoxana") Then
+        ElseIf drugname.Contains("cyclophosphamide") Or drugname.Contains("endoxana") Then
             '080101 - Cytotoxic Drugs
             Return "080101 practice drug"
         ElseIf drugname.Contains("leflunomide") Or drugname.Contains("arava") Then
@@ -484,7 +492,7 @@ Partial Public Class SVToolMain
         ElseIf drugname.Contains("balsalazide") Or drugname.Contains("colazide") Then
             '0105 - Drugs used in Bowel disorders
             Return "0105 practice drug"
-        ElseIf drugname.Contains("ciclosporin") Or drugname.Contains("neoral") Or drugname.Contains("sandimmum") Or drugname.Contains("cyclosporin") Then
+        ElseIf drugname.Contains("ciclosporin") Or drugname.Contains("neoral") Or drugname.Contains("sandimmun") Or drugname.Contains("cyclosporin") Then
             '080202 - Immunosuppresants
             Return "080202 practice drug"
         ElseIf drugname.Contains("darbepoetin alfa") Or drugname.Contains("aranesp") Then

@@ -359,8 +359,8 @@ Public Class MidelixMain
                 System.IO.Directory.CreateDirectory(InitialDir)
             End If
             ' Picks the first free name: stub.xml, then stub_1.xml, stub_2.xml and so on. If the
-            ' directory cannot be created or checked, the exception is swallowed and myFile stays
-            ' "". A generated name then returns "", and the dialog opens with no name.
+            ' directory cannot be created or checked, the error is shown and myFile stays "". A
+            ' generated name then returns "", and the dialog opens with no name.
             If Not System.IO.File.Exists(InitialDir & "\" & fileNameStub & ".xml") Then
                 myFile = fileNameStub & ".xml"
             End If
@@ -372,7 +372,7 @@ Public Class MidelixMain
                 x = x + 1
             End While
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
         If GenerateName Then
@@ -403,11 +403,12 @@ Public Class MidelixMain
         ''do work
         If Not myFile = "" Then
 
+            Dim fs As System.IO.FileStream = Nothing
             Try
                 ' FileMode.Create replaces a file of the same name, which matters when the user
                 ' picks an existing file in the dialog. The XML declaration is written by hand
                 ' with no encoding attribute, although the text is UTF-16.
-                Dim fs As New System.IO.FileStream(myFile, IO.FileMode.Create)
+                fs = New System.IO.FileStream(myFile, IO.FileMode.Create)
                 Dim w As New System.Xml.XmlTextWriter(fs, System.Text.Encoding.Unicode)
                 w.Formatting = Xml.Formatting.Indented
                 w.Indentation = 4
@@ -497,6 +498,7 @@ Public Class MidelixMain
                 createMidelixXML = myFile
 
             Catch ex As Exception
+                If fs IsNot Nothing Then fs.Close()
                 MessageBox.Show(ex.Message)
                 GoTo returnblank
             End Try
@@ -504,7 +506,7 @@ Public Class MidelixMain
             GoTo returnblank
         End If
         ' Returns the full path when the file was written. It returns "" when no name was found,
-        ' the dialog was cancelled or writing failed, and only a write failure shows a message.
+        ' the dialog was cancelled or writing failed.
         Exit Function
 
 returnblank:

@@ -460,6 +460,10 @@ Public Class lo_AlcoholBI_New
             PatientNode.Nodes.Add(FUNodes.Item(0))
         ElseIf FUNodes.Count > 1 Then
             counts.PatientsProvidedFU.Incriment(1)
+            Dim SubNode As TreeNode = addNode(PatientNode, TreeIcon.Symbol, "Follow-Ups", "Expand for a list of all follow-ups recorded during the audit period", "Follow-Up", Color.DarkGray, Nothing)
+            For Each node As TreeNode In FUNodes
+                SubNode.Nodes.Add(node)
+            Next
         End If
 
 

@@ -27,7 +27,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
 
     Dim sqlstring As String
     Dim ok As Boolean = True
-    Dim reader As OleDbDataReader
+    Dim reader As OleDbDataReader = Nothing
     Dim newrow As DataRow
 
     Dim colCheckCommand As OleDbCommand
@@ -101,6 +101,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
       End While
       reader.Close()
     Catch ex As Exception
+      If reader IsNot Nothing Then reader.Close()
       ok = False
     End Try
 
@@ -121,7 +122,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Dim sqlstring As String
     Dim Command As OleDbCommand
     Dim ok As Boolean = True
-    Dim reader As OleDbDataReader
+    Dim reader As OleDbDataReader = Nothing
     Dim newrow As DataRow
     Dim startdate As Date
     Dim ErrorMessage As String = ""
@@ -168,6 +169,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
       reader.Close()
 
     Catch ex As Exception
+      If reader IsNot Nothing Then reader.Close()
       ok = False
     End Try
 
@@ -186,9 +188,9 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Dim progress As Decimal = 0
     ' The destination is cleared so each call replaces the previous contents.
     DestinationTable.Clear()
-    ' With no sort given, filter is ignored and every Triggers row is used.
+    ' With no sort given, the Triggers rows that match filter are used in their own order.
     If optionalSort = "" Then
-      rows = RCDataSet.Tables("Triggers").Select()
+      rows = RCDataSet.Tables("Triggers").Select(filter)
     Else
       rows = RCDataSet.Tables("Triggers").Select(filter, optionalSort)
     End If
@@ -199,6 +201,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
       progress = 0
       For i = 0 To rows.GetUpperBound(0)
         If incidentBased Then
+          rownow = rows(i).Item("StartDate")
           If rownow >= AuditStartl Then
             Dim newRow As DataRow = DestinationTable.NewRow
 

@@ -127,6 +127,20 @@ Public Class MailTests
     End Sub
 
     <Fact>
+    Public Sub DefaultMailWithAMalformedSettingsFileSaysSo()
+        Using reg As New RegistrySandbox
+            RegistrySandbox.SetValue("DefaultMailURL", New Uri(TempFile("defaultmail.xml", "<?xml version=""1.0""?><DefaultMailSettings><MailSettings>")).AbsoluteUri)
+            UseMail(False, False, True)
+            Dim sent As Boolean = True
+
+            Dim seen = Answering(Sub() sent = SVToolMain.sendEmail("board@healthboard.example", "Submission", "Monthly data"))
+
+            Assert.False(sent)
+            Assert.Contains("Default email settings are currently unavailable", seen.First)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SmtpWithoutAServerAsksForTheSettings()
         UseMail(False, True, False)
         Dim sent As Boolean = True
@@ -169,9 +183,16 @@ Public Class MailTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ForceClaimWithoutACHPRefusesAndStaysOpen()
-        SVToolMain.CHP = ""
+    <Theory>
+    <InlineData("", "You must select your CHP")>
+    <InlineData("Test CHP", "Error sending mail")>
+    Public Sub ForceClaimThatCannotBeSentStaysOpenWithItsText(chp As String, message As String)
+        Dim closedPort As New TcpListener(IPAddress.Loopback, 0)
+        closedPort.Start()
+        UseMail(False, True, False, "127.0.0.1", CType(closedPort.LocalEndpoint, IPEndPoint).Port)
+        closedPort.Stop()
+        SVToolMain.CHPlist.addCHP("Test CHP", "chp@healthboard.example")
+        SVToolMain.CHP = chp
         Dim openAfterSubmit As Boolean
         Dim claim As New EmailForceClaim("Alcohol BI", "0101011234", "No follow up")
 
@@ -181,12 +202,12 @@ Public Class MailTests
                                  Find(Of TextBox)(f, "TextBoxComments").Text = "Seen elsewhere"
                                  Find(Of TextBox)(f, "TextBoxName").Text = "Dr Test"
                                  Find(Of Button)(f, "ButtonSubmit").PerformClick()
-                                 openAfterSubmit = f.Visible
+                                 openAfterSubmit = f.Visible And Find(Of TextBox)(f, "TextBoxComments").Text = "Seen elsewhere"
                                  f.Close()
                                  Return True
                              End Function)
 
         Assert.True(openAfterSubmit)
-        Assert.Contains("You must select your CHP", seen.Last)
+        Assert.Contains(message, seen.Last)
     End Sub
 End Class

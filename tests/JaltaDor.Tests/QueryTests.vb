@@ -130,6 +130,7 @@ Public Class QueryTests
     <InlineData("WARFARIN 1mg", "0208 practice drug")>
     <InlineData("Olanzapine with warfarin", "040201 practice drug")>
     <InlineData("Diazepam 5mg tablets", "")>
+    <InlineData("Cyclophosphamide 50mg tablets", "080101 practice drug")>
     Public Sub GetBNF_FirstMatchingNameRule(ByVal drug As String, ByVal expected As String)
         Assert.Equal(expected, SVToolMain.getBNF(drug))
     End Sub

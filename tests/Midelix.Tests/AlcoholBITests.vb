@@ -89,6 +89,18 @@ Public Class AlcoholBITests
     End Sub
 
     <Fact>
+    Public Sub TwoFollowUpsInThePeriodBothShowUnderThePatient()
+        Dim db As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N") & ".sql")
+        File.WriteAllText(db, File.ReadAllText(PracticeDb()) & "INSERT INTO xv_readcodeevent VALUES ('ALC06', 'E0603', '9k1C.', '2026-10-25 00:00:00.000', '2026-10-25 00:00:00.000', NULL);")
+        SVToolMain.ServerName = db
+        Dim tree As TreeView = Audit(#10/1/2026#, #10/31/2026#)
+        File.Delete(db)
+        Dim ross As TreeNode = tree.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Screening Only and Follow-ups").Nodes.Cast(Of TreeNode).Single(Function(n) n.Text.StartsWith("Ross"))
+        Dim followUps As TreeNode = Assert.Single(ross.Nodes.Cast(Of TreeNode))
+        Assert.Equal({"15/10/2026 Follow-Up", "25/10/2026 Follow-Up"}, followUps.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub PaymentAndFollowUpReportsOpenWithTheirParametersAndRows()
         Audit(#10/1/2026#, #10/31/2026#)
         main.TabControlServices.SelectedTab = main.TabControlServices.TabPages("Alcohol BI")

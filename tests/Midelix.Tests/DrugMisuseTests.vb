@@ -167,4 +167,22 @@ Public Class DrugMisuseTests
         written.ReadXml(file)
         Assert.Equal(9, written.Tables("BBVpatients").Rows.Count)
     End Sub
+
+    <Fact>
+    Public Sub FillPatients_TakesTheFilteredTriggersAndInIncidentModeThoseOfThePeriod()
+        Dim rcdata As New JaltaDor.RCData
+        ' The register in and before the period, and another code in it.
+        For Each trigger As String In {"P1 9k5.. 2026-10-10", "P2 9k5.. 2026-09-10", "P3 1T10. 2026-10-12"}
+            Dim part() As String = trigger.Split(" "c)
+            rcdata.Tables("Triggers").Rows.Add(part(0), "", "Surname", "Forename", #1/1/1980#, "G1", Nothing, "G1", part(1), "E1", CDate(part(2)), CDate(part(2)), "", "M", Nothing, False)
+        Next
+        Dim bbv As New AuditData.BBVpatientsDataTable
+        lo_bbv_activity.AuditStartl = #10/1/2026#
+        lo_bbv_activity.AuditEndl = #10/31/2026#
+
+        lo_bbv_activity.FillPatients(bbv, "Readcode = '9k5..'", rcdata, False, Nothing)
+        Assert.Equal({"P1", "P2"}, bbv.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("PatientKey"))).ToArray)
+        lo_bbv_activity.FillPatients(bbv, "Readcode = '9k5..'", rcdata, True, Nothing)
+        Assert.Equal("P1", CStr(Assert.Single(bbv.Rows.Cast(Of DataRow))("PatientKey")))
+    End Sub
 End Class
