@@ -205,10 +205,10 @@ Public Class MidelixMain
             If ClaimNode.Tag.GetType.ToString.EndsWith("TreeInfo") Then localTag = CType(ClaimNode.Tag, TreeInfo)
         End If
         comments = ""
-        ' Child nodes with image index 13 are joined one per line into the Criteria text. If there
+        ' Child nodes with the cross icon are joined one per line into the Criteria text. If there
         ' are none, the claim node's own text is used.
         For Each childNode As TreeNode In ClaimNode.Nodes
-            If childNode.ImageIndex = 13 Then
+            If childNode.ImageIndex = TreeIcon.Cross Then
                 If comments = "" Then
                     comments = childNode.Text
                 Else

@@ -282,8 +282,8 @@ Public Class lo_AlcoholBI_New
                 'At least a year, or the audit date has passed (first intervention)
                 If bilastyear = #12:00:00 AM# Or DateRead >= ClaimDate.AddYears(1) Then
 
-                    BINode1.ImageIndex = 12
-                    BINode1.SelectedImageIndex = 12
+                    BINode1.ImageIndex = TreeIcon.Rectangle
+                    BINode1.SelectedImageIndex = TreeIcon.Rectangle
                     BINode1.ForeColor = Color.DarkGreen
                     Info.ToolTipText = "Read code: " & row!ReadCode
                     BIfound = True
@@ -291,8 +291,8 @@ Public Class lo_AlcoholBI_New
                     ClaimDate = DateRead
 
                 Else
-                    BINode1.ImageIndex = 13
-                    BINode1.SelectedImageIndex = 13
+                    BINode1.ImageIndex = TreeIcon.Cross
+                    BINode1.SelectedImageIndex = TreeIcon.Cross
                     BINode1.ForeColor = Color.Red
                     Info.ToolTipText = "A previous brief intervention was recorded on " & bilastyear.ToString("dd/MM/yyyy") & vbNewLine & _
                     "Only one brief intervention claim per patient per 12 months" & vbNewLine & "Read code: " & row!ReadCode
@@ -326,7 +326,7 @@ Public Class lo_AlcoholBI_New
         ElseIf BINodes.Count > 1 And LastBIDate >= SVToolMain.AuditStart And LastBIDate <= SVToolMain.AuditEnd Then
             counts.PatientsProvidedBI.Incriment(1)
             Dim BINodeForeColor As Color = Color.Red
-            Dim BIImage As Integer = 13
+            Dim BIImage As Integer = TreeIcon.Cross
 
             Dim NodeName = "Alcohol Brief Intervention"
 
@@ -334,7 +334,7 @@ Public Class lo_AlcoholBI_New
                 ' The group node shows green only when the latest BI passed.
                 If BIfound Then
                     BINodeForeColor = Color.DarkGreen
-                    BIImage = 12
+                    BIImage = TreeIcon.Rectangle
                 End If
 
                 NodeName = LastBIDate.ToString("dd/MM/yyyy") & " - Alcohol Brief Intervention"
@@ -420,13 +420,13 @@ Public Class lo_AlcoholBI_New
                             'if the patient has not been followed up in the last 12 months and has
                             'never had a BI then follow up invalid
                             'Follow ups where no previous BI was recorded cannot be claimed for at all
-                            FUNode1.ImageIndex = 0
-                            FUNode1.SelectedImageIndex = 0
+                            FUNode1.ImageIndex = TreeIcon.Dash
+                            FUNode1.SelectedImageIndex = TreeIcon.Dash
                             FUNode1.ForeColor = Color.DarkGray
                             FUfail = True
                         Else
-                            FUNode1.ImageIndex = 0
-                            FUNode1.SelectedImageIndex = 0
+                            FUNode1.ImageIndex = TreeIcon.Dash
+                            FUNode1.SelectedImageIndex = TreeIcon.Dash
                             FUNode1.ForeColor = Color.DarkGray
                             FUfound = True
 
@@ -437,8 +437,8 @@ Public Class lo_AlcoholBI_New
 
                     Else
                         'PREVIOUSLY CLAIMED FOLLOWUP WITHIN PAST YEAR
-                        FUNode1.ImageIndex = 0
-                        FUNode1.SelectedImageIndex = 0
+                        FUNode1.ImageIndex = TreeIcon.Dash
+                        FUNode1.SelectedImageIndex = TreeIcon.Dash
                         FUNode1.ForeColor = Color.DarkGray
                         FUfail = True
                     End If
@@ -507,7 +507,7 @@ Public Class lo_AlcoholBI_New
 
 
         If Included Then
-            Dim iconIndex As Integer = 33
+            Dim iconIndex As Integer = TreeIcon.Symbol
 
             If FUfound Then
                 PatientRow("FollowUp") = "Pass"
@@ -519,15 +519,13 @@ Public Class lo_AlcoholBI_New
                 PatientRow("FollowUp") = "-"
             End If
 
-            ' The 30 passed here is the same amount as PaymentBI, which the totals and the payment
-            ' report use.
-            If BIfound Then AddClaim(PatientRow, LastBIDate, "Brief Intervention", 30, 0, 0)
+            If BIfound Then AddClaim(PatientRow, LastBIDate, "Brief Intervention", PaymentBI, 0, 0)
 
 
             ' In this single-line If the part after the colon belongs to the Else, so
             ' ScreeningOnly is set only when the patient has neither a passing nor a failing BI.
             ' LocalNodes files every other included patient under "Brief Interventions".
-            If BIfound Then iconIndex = 12 Else If BIfail Then iconIndex = 13 Else iconIndex = 0 : PatientRow.Item("ScreeningOnly") = True
+            If BIfound Then iconIndex = TreeIcon.Rectangle Else If BIfail Then iconIndex = TreeIcon.Cross Else iconIndex = TreeIcon.Dash : PatientRow.Item("ScreeningOnly") = True
             PatientNode.ImageIndex = iconIndex
             PatientNode.SelectedImageIndex = iconIndex
 
