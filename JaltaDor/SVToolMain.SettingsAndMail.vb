@@ -331,7 +331,6 @@ Partial Public Class SVToolMain
                         Dim xMailSettings As XmlElement = Nothing
                         Try
                             Dim xData As String = ""
-                            Dim fName As String = ""
                             Dim xReader As StreamReader = New StreamReader(FileName, True)
                             Dim xTools As XmlDocument = New XmlDocument
                             xData = xReader.ReadToEnd()
@@ -351,7 +350,7 @@ Partial Public Class SVToolMain
                                     If xMailItem.Item("ForTool").InnerText = localName Then
                                         Dim dMailName, dMailPort As String
                                         Dim dSSL As Boolean
-                                        Dim dAddress, dServer, dUserName, dPassword As String
+                                        Dim dAddress, dServer, dPassword As String
                                         dServer = xMailItem.Item("MailServer").InnerText
                                         dMailPort = xMailItem.Item("MailPort").InnerText
                                         dMailName = xMailItem.Item("MailAddress").InnerText
@@ -473,7 +472,6 @@ Partial Public Class SVToolMain
     Public Shared Function GetRegistry() As String
         GetRegistry = ""
         Dim regKey As Microsoft.Win32.RegistryKey = Nothing
-        Dim IsNewKey As Boolean = False
         Try
             regKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Talrivik", True)
             If regKey Is Nothing Then

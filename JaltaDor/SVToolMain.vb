@@ -27,8 +27,6 @@ Partial Public Class SVToolMain
     Public Shared Function poptriggers(ByVal readcodes As String, ByVal fillTable As DataTable, ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Boolean
         Dim comm As OleDbCommand
         Dim comm_string As String
-        Dim date_from As String = AuditStart.ToString("yyyy-MM-dd")
-        Dim date_to As String = AuditEnd.ToString("yyyy-MM-dd")
         Dim matched As Boolean = True
         Dim registrationDateExists As Integer
         Dim errorMessage As String = ""
@@ -289,8 +287,6 @@ Partial Public Class SVToolMain
     Public Shared Function PopCriteria(ByVal readcodes As String, ByVal fillTable As DataTable, ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Boolean
         Dim matched As Boolean = True
         Dim comm_string As String
-        Dim date_from As String = AuditStart.ToString("yyyy-MM-dd")
-        Dim date_to As String = AuditEnd.ToString("yyyy-MM-dd")
         ' Both branches send the same SQL. The All flag only changes the date test applied to each
         ' row below.
         If All Then

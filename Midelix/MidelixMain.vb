@@ -341,7 +341,7 @@ Public Class MidelixMain
     Public Function createMidelixXML(Optional GenerateName As Boolean = False) As String
 
         ''Work out file name
-        Dim myFile, fileNameStub, strFilename, InitialDir As String
+        Dim myFile, fileNameStub, InitialDir As String
         myFile = ""
         ' Practice code P1 with an audit ending in March gives "P1_Submission_Mar" followed by the
         ' two-digit year. The month abbreviation follows the current culture.
@@ -451,7 +451,7 @@ Public Class MidelixMain
                     If Not sr.Is_DateNull Then
                         ' WriteValue formats dates and decimals in XML schema form, whatever the
                         ' user's culture.
-                        w.WriteValue(CDate(sr._Date))
+                        w.WriteValue(sr._Date)
                     End If
                     w.WriteEndElement()
                     w.WriteStartElement("CHINumber")
@@ -466,22 +466,22 @@ Public Class MidelixMain
                     w.WriteEndElement()
                     w.WriteStartElement("Amount1")
                     If Not sr.IsAmount1Null Then
-                        w.WriteValue(CDec(sr.Amount1))
+                        w.WriteValue(sr.Amount1)
                     End If
                     w.WriteEndElement()
                     w.WriteStartElement("Amount2")
                     If Not sr.IsAmount2Null Then
-                        w.WriteValue(CDec(sr.Amount2))
+                        w.WriteValue(sr.Amount2)
                     End If
                     w.WriteEndElement()
                     w.WriteStartElement("Amount3")
                     If Not sr.IsAmount3Null Then
-                        w.WriteValue(CDec(sr.Amount3))
+                        w.WriteValue(sr.Amount3)
                     End If
                     w.WriteEndElement()
                     w.WriteStartElement("TotalAmount")
                     If Not sr.IsTotalAmountNull Then
-                        w.WriteValue(CDec(sr.TotalAmount))
+                        w.WriteValue(sr.TotalAmount)
                     End If
                     w.WriteEndElement()
                     w.WriteStartElement("Encounter")

@@ -75,7 +75,7 @@ Public Class lo_AlcoholBI_New
         PatientNode.Tag = pInfo
 
         Dim Results() As DataRow
-        Dim PatientReadcodes As DataTable = Me.GetPatientsReadcodes(CType(pInfo, Patient).PatientKey)
+        Dim PatientReadcodes As DataTable = Me.GetPatientsReadcodes(pInfo.PatientKey)
 
         'we only want to count patients screened once, keep track of these variables with a flag
         Dim PreviousDate As New Date

@@ -18,10 +18,6 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     ' Purpose: This function fills a DataTable with patients from the Database.
     '========================================================================================
 
-    Dim AuditStart As DateTime = Nothing
-    Dim AuditEnd As DateTime = Now
-    Dim StrAuditStart = AuditStart.ToString("yyyy-MM-dd")
-    Dim StrAuditEnd = AuditEnd.ToString("yyyy-MM-dd")
     Dim Command As OleDbCommand
 
 
@@ -33,7 +29,6 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Dim colCheckCommand As OleDbCommand
     Dim colCheckOk As Integer
 
-    Dim ErrorMessage As String = ""
 
     ' col_length is null when xv_patients has no postcode column. The query then returns 0,
     ' otherwise 1.
@@ -117,15 +112,12 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     ' function to popualte the datatable -- we then 'copy' the datatable to a new one that can be
     ' exported with or without
     '====================================================================================================
-    Dim auditStart = AuditStartl.ToString("yyyy-MM-dd")
-    Dim auditEnd = AuditEndl.ToString("yyyy-MM-dd")
     Dim sqlstring As String
     Dim Command As OleDbCommand
     Dim ok As Boolean = True
     Dim reader As OleDbDataReader = Nothing
     Dim newrow As DataRow
     Dim startdate As Date
-    Dim ErrorMessage As String = ""
 
     If All Then
       ' The query is the same for either value of All. All only changes the date filter applied
@@ -319,15 +311,13 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
   Private Function GetLastReadCode(ByVal RCTable As DataTable, ByVal filter As String) As String
 
     Dim RCRows() As JaltaDor.RCData.ReadcodesRow
-    Dim lastRow As JaltaDor.RCData.ReadcodesRow
 
     ' This needs a typed Readcodes table, because the selected rows are used as ReadcodesRow.
     ' Sorting by StartDate descending puts the latest record at index 0.
     RCRows = RCTable.Select(filter, "StartDate DESC")
 
     If RCRows.Length > 0 Then
-      lastRow = RCRows(0)
-      Return lastRow.Readcode
+      Return RCRows(0).Readcode
     End If
     Return ""
   End Function
@@ -351,18 +341,16 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
   Private Function GetLastDate(ByVal RCTable As DataTable, ByVal filter As String) As Date
 
     Dim RCRows() As JaltaDor.RCData.ReadcodesRow
-    Dim lastRow As JaltaDor.RCData.ReadcodesRow
 
     RCRows = RCTable.Select(filter, "StartDate DESC")
 
     If RCRows.Length > 0 Then
-      lastRow = RCRows(0)
-      Return lastRow.StartDate
+      Return RCRows(0).StartDate
     End If
 
     ' With no matching record this returns the default Date, 01/01/0001, so callers should test
     ' for it.
-    Return CType(Nothing, Date)
+    Return Nothing
   End Function
 
   Friend Function GetDecimalValue(ByVal Extension As String) As Decimal
@@ -435,7 +423,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Dim monthRemainder As Integer
     Dim accurateAge As System.Decimal
 
-    If AsOf = "#1/1/1700#" Then
+    If AsOf = #1/1/1700# Then
       AsOf = Date.Now
     End If
 
