@@ -83,7 +83,7 @@ Public Class lo_AlcoholBI_New
 
 #Region "Screening"
         Dim ScreenNodes As New Collection(Of TreeNode) 'we hold the screening nodes in this first to form a sub-node if more than 1 screening is found
-        Dim ScreenedWithSHHO As Boolean = False
+        Dim ScreenedWithFAST As Boolean = False
         Dim ScreenedWith5Shot As Boolean = False
         Dim ScreenedWithOther As Boolean = False
         Dim ScreenedByOtherAgency As Boolean = False
@@ -124,8 +124,8 @@ Public Class lo_AlcoholBI_New
                             ScreenedWith = "FAST questionnaire"
                             ' Each tool flag makes its counter increase at most once per patient,
                             ' however many screenings used that tool.
-                            If Not ScreenedWithSHHO Then counts.ScreenedWithFAST.Incriment(1)
-                            ScreenedWithSHHO = True
+                            If Not ScreenedWithFAST Then counts.ScreenedWithFAST.Incriment(1)
+                            ScreenedWithFAST = True
                         ElseIf row.Item("Value").ToString.ToLower.Contains("shot") Then
                             ScreenedWith = "5 Shot questionnaire"
                             If Not ScreenedWith5Shot Then counts.ScreenedWith5Shot.Incriment(1)

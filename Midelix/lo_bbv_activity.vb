@@ -12,7 +12,7 @@ Module lo_bbv_activity
   Public AuditStartl As DateTime = New DateTime(2008, 1, 1)
   Public AuditEndl As DateTime = New DateTime(2016, 1, 1)
 
-  Public Function poptriggers2(ByVal readcodes As String, ByVal fillTable As DataTable, _
+  Public Function PopPatients(ByVal readcodes As String, ByVal fillTable As DataTable, _
 ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Boolean
     '========================================================================================
     ' Purpose: This function fills a DataTable with patients from the Database.
@@ -473,7 +473,7 @@ ByVal connection As OleDbConnection, Optional ByVal All As Boolean = True) As Bo
     Try
       connection.Open()
       Dim rcdata As New JaltaDor.RCData
-      If Not poptriggers2(readcodes.GetTriggerWhere("r.ReadCode"), rcdata.Tables("Triggers"), connection) Then Return ""
+      If Not PopPatients(readcodes.GetTriggerWhere("r.ReadCode"), rcdata.Tables("Triggers"), connection) Then Return ""
       If Not PopCriteria(readcodes.GetWhere("HepB") & " OR " & readcodes.GetWhere("HepC") & " OR " & readcodes.GetWhere("HIV"), rcdata.Readcodes, connection) Then Return ""
 
       FillPatients(MidelixMain.BBV, "", rcdata, False, Nothing)
